@@ -1,0 +1,22 @@
+Imports System.Reflection
+
+Namespace Util
+Public Class FuncoesBasicas
+
+    Public Shared Function ObterDescricaoEnumerador(ByVal value As [Enum]) As String
+
+        Dim fi As FieldInfo
+        Dim attributes As ComponentModel.DescriptionAttribute()
+
+        Try
+            fi = value.GetType().GetField(value.ToString())
+            attributes = CType(fi.GetCustomAttributes(GetType(ComponentModel.DescriptionAttribute), False), ComponentModel.DescriptionAttribute())
+            Return If(attributes.Length > 0, attributes(0).Description, value.ToString())
+
+        Catch ex As Exception
+            Return String.Empty
+        End Try
+    End Function
+
+End Class
+End Namespace
