@@ -52,8 +52,8 @@ Public Class Diretorios
             Dim NovoDiretorio As String = fbd1.SelectedPath
 
             Dim DiretorioAntigo As String
-            Dim lastNovo As Byte = NovoDiretorio.LastIndexOf("\")
-            Dim lastAntigo As Byte
+            Dim lastNovo As Integer = NovoDiretorio.LastIndexOf("\")
+            Dim lastAntigo As Integer
             Dim msg2 As String = Nothing
 
             ' The loop does not stop at the first conflict. A later conflicting row overwrites

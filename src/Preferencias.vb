@@ -86,7 +86,7 @@ Public Class Preferencias
     Private Sub SelecionarDiretorio()
         Dim success As String = Nothing
         Dim s, x As String
-        Dim i, j As Byte
+        Dim i, j As Integer
 
         If fdb1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' The box is cleared first, so a rejected folder leaves it empty rather than keeping

@@ -324,8 +324,7 @@ Public Class Principal
 
         Log.GravarMsg("Verificando .NET...")
 
-        ' An empty machine name opens the local registry.
-        Dim rk As Microsoft.Win32.RegistryKey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.LocalMachine, String.Empty)
+        Dim rk As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
 
         Dim framework As Microsoft.Win32.RegistryKey = rk.OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\")
 

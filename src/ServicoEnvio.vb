@@ -189,7 +189,7 @@ Public Class ServicoEnvio
             envio.resultado = 9
         Catch ex As Exception
             Log.GravarEx(ex, Nothing, "Não foi possível carregar o arquivo. Motivo: " & ex.Message)
-            envio.resultado = 91
+            envio.resultado = -91
         End Try
 
         Try
