@@ -52,7 +52,7 @@ Public Class Diretorios
             Dim NovoDiretorio As String = fbd1.SelectedPath
 
             Dim DiretorioAntigo As String
-            Dim lastNovo As Integer = NovoDiretorio.LastIndexOf("\")
+            Dim lastNovo As Integer = NovoDiretorio.LastIndexOf(IO.Path.DirectorySeparatorChar)
             Dim lastAntigo As Integer
             Dim msg2 As String = Nothing
 
@@ -61,10 +61,10 @@ Public Class Diretorios
             For i As Integer = 0 To dgvDiretorios.RowCount - 1
 
                 DiretorioAntigo = dgvDiretorios.Rows(i).Cells(0).Value
-                lastAntigo = DiretorioAntigo.LastIndexOf("\")
+                lastAntigo = DiretorioAntigo.LastIndexOf(IO.Path.DirectorySeparatorChar)
 
-                ' Nesting is judged by substring plus the position of the last backslash. Paths
-                ' whose last backslash sits at the same index count as siblings, so C:\dados\abc
+                ' Nesting is judged by substring plus the position of the last path separator. Paths
+                ' whose last separator sits at the same index count as siblings, so C:\dados\abc
                 ' is accepted next to C:\dados\ab.
                 If DiretorioAntigo.Equals(NovoDiretorio) Then
                     'Está repetido. Nao deve ser adicionado outro com o mesmo nome

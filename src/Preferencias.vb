@@ -96,9 +96,9 @@ Public Class Preferencias
             s = fdb1.SelectedPath
             success = Nothing
 
-            ' Positions of the last backslash in the chosen and monitored paths. A Contains match
+            ' Positions of the last path separator in the chosen and monitored paths. A Contains match
             ' only counts as nesting when these differ.
-            i = s.LastIndexOf("\")
+            i = s.LastIndexOf(IO.Path.DirectorySeparatorChar)
 
             ' The first monitored folder that equals, contains or lies inside the chosen path
             ' shows its message and ends the selection.
@@ -107,7 +107,7 @@ Public Class Preferencias
                 If x.Equals(s) Then
                     success = "O diretório " & s & " está configurado para ser monitorado."
                 Else
-                    j = x.LastIndexOf("\")
+                    j = x.LastIndexOf(IO.Path.DirectorySeparatorChar)
                     If x.Contains(s) AndAlso i <> j Then
                         success = "O diretório " & s & " contém o diretório " & x & ", que já está sendo monitorado."
                     ElseIf s.Contains(x) AndAlso i <> j Then

@@ -75,9 +75,9 @@ Public Module Ambiente
 
     ''' <summary>
     ''' Executa a ação fechando cada caixa de mensagem que ela abrir com a resposta informada, e
-    ''' devolve o título e o texto de cada uma
+    ''' devolve o título e o texto de cada uma; as outras janelas vão para outraJanela
     ''' </summary>
-    Public Function ComMensagens(ByVal acao As Action, Optional ByVal resposta As DialogResult = DialogResult.OK) As List(Of String)
+    Public Function ComMensagens(ByVal acao As Action, Optional ByVal resposta As DialogResult = DialogResult.OK, Optional ByVal outraJanela As Action(Of Form) = Nothing) As List(Of String)
         Dim mensagens As New List(Of String)
         ComJanelas(acao,
             Sub(janela)
@@ -85,6 +85,8 @@ Public Module Ambiente
                     Dim texto = janela.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(janela)
                     mensagens.Add(janela.Text & ": " & CStr(texto))
                     janela.DialogResult = resposta
+                ElseIf outraJanela IsNot Nothing Then
+                    outraJanela(janela)
                 End If
             End Sub)
         Return mensagens
