@@ -33,10 +33,23 @@ Public Class TestesJanelas
         If File.Exists(logEventos) Then File.Delete(logEventos)
 
         Using programa = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
-            Xdotool("key --window " & EsperarJanela("AVISO") & " Return")
-            Xdotool("mousemove --window " & EsperarJanela("Enviador XML") & " 320 50 click 1")
-            Assert.True(programa.WaitForExit(30000))
-            Assert.Equal(0, programa.ExitCode)
+            Try
+                EsperarJanela("AVISO")
+                ' Fecha o aviso de pendências e clica em "Encerrar o programa", até o programa sair
+                For tentativa As Integer = 1 To 20
+                    Dim aviso As String = Xdotool("search --name ""^AVISO$""")
+                    If aviso <> String.Empty Then
+                        Xdotool("key --window " & aviso.Split(CChar(vbLf)).First & " Return")
+                    Else
+                        Xdotool("mousemove --window " & EsperarJanela("Enviador XML") & " 320 50 click 1")
+                    End If
+                    If programa.WaitForExit(1500) Then Exit For
+                Next
+                Assert.True(programa.HasExited)
+                Assert.Equal(0, programa.ExitCode)
+            Finally
+                If Not programa.HasExited Then programa.Kill()
+            End Try
         End Using
 
         Dim texto As String = File.ReadAllText(logEventos)
