@@ -17,10 +17,17 @@ Public Class TestesJanelas
         End Using
     End Function
 
+    ''' <summary>
+    ''' Primeira janela com o título informado (vazio se não há nenhuma)
+    ''' </summary>
+    Private Function BuscarJanela(ByVal titulo As String) As String
+        Return Xdotool("search --name ""^" & titulo & "$""").Split(CChar(vbLf)).First
+    End Function
+
     Private Function EsperarJanela(ByVal titulo As String) As String
         For tentativa As Integer = 1 To 300
-            Dim janela As String = Xdotool("search --name ""^" & titulo & "$""")
-            If janela <> String.Empty Then Return janela.Split(CChar(vbLf)).First
+            Dim janela As String = BuscarJanela(titulo)
+            If janela <> String.Empty Then Return janela
             Threading.Thread.Sleep(100)
         Next
         Throw New TimeoutException("Janela não exibida: " & titulo)
@@ -37,9 +44,9 @@ Public Class TestesJanelas
                 EsperarJanela("AVISO")
                 ' Fecha o aviso de pendências e clica em "Encerrar o programa", até o programa sair
                 For tentativa As Integer = 1 To 20
-                    Dim aviso As String = Xdotool("search --name ""^AVISO$""")
+                    Dim aviso As String = BuscarJanela("AVISO")
                     If aviso <> String.Empty Then
-                        Xdotool("key --window " & aviso.Split(CChar(vbLf)).First & " Return")
+                        Xdotool("key --window " & aviso & " Return")
                     Else
                         Xdotool("mousemove --window " & EsperarJanela("Enviador XML") & " 320 50 click 1")
                     End If
