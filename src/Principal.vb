@@ -26,6 +26,7 @@ Public Class Principal
     End Sub
 
     Private Sub btnEncerrar_Click(sender As System.Object, e As System.EventArgs) Handles btnEncerrar.Click
+        OcultarNfi()
         Sair("Saída voluntária.")
     End Sub
 

@@ -39,6 +39,9 @@ Public Class TestesJanelas
         Dim logEventos As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Log", "Evento", Now.ToString("yyyy-MM-dd") & ".txt")
         If File.Exists(logEventos) Then File.Delete(logEventos)
 
+        ' Com uma bandeja do sistema na tela, o ícone da bandeja fica visível até o encerramento
+        Dim bandeja = Process.Start(New ProcessStartInfo("trayer", "--edge top --align left --widthtype pixel --width 100 --height 32") With {.UseShellExecute = False})
+        Threading.Thread.Sleep(1000)
         Using programa = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
             Try
                 EsperarJanela("AVISO")
@@ -56,6 +59,7 @@ Public Class TestesJanelas
                 Assert.Equal(0, programa.ExitCode)
             Finally
                 If Not programa.HasExited Then programa.Kill()
+                bandeja.Kill()
             End Try
         End Using
 
