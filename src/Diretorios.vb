@@ -52,8 +52,6 @@ Public Class Diretorios
             Dim NovoDiretorio As String = fbd1.SelectedPath
 
             Dim DiretorioAntigo As String
-            Dim lastNovo As Integer = NovoDiretorio.LastIndexOf(IO.Path.DirectorySeparatorChar)
-            Dim lastAntigo As Integer
             Dim msg2 As String = Nothing
 
             ' The loop does not stop at the first conflict. A later conflicting row overwrites
@@ -61,19 +59,17 @@ Public Class Diretorios
             For i As Integer = 0 To dgvDiretorios.RowCount - 1
 
                 DiretorioAntigo = dgvDiretorios.Rows(i).Cells(0).Value
-                lastAntigo = DiretorioAntigo.LastIndexOf(IO.Path.DirectorySeparatorChar)
 
-                ' Nesting is judged by substring plus the position of the last path separator. Paths
-                ' whose last separator sits at the same index count as siblings, so C:\dados\abc
-                ' is accepted next to C:\dados\ab.
+                ' Um diretório está dentro de outro quando o seu caminho começa pelo caminho do outro
+                ' seguido do separador, assim C:\dados\abc não está dentro de C:\dados\ab.
                 If DiretorioAntigo.Equals(NovoDiretorio) Then
                     'Está repetido. Nao deve ser adicionado outro com o mesmo nome
                     msg2 = "O diretório " & NovoDiretorio & " já está configurado."
-                ElseIf NovoDiretorio.Contains(DiretorioAntigo) AndAlso lastNovo <> lastAntigo Then
+                ElseIf NovoDiretorio.StartsWith(DiretorioAntigo.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar, StringComparison.Ordinal) Then
                     'Está contido em outro, portanto não pdoe ser adicionado pois o outro já está sendo escaneado
                     'Desconsidero os diretórios iguais, pois já tratei acima
                     msg2 = "O diretório " & NovoDiretorio & " está dentro do diretório " & DiretorioAntigo & ", que já foi adicionado. Não é permitido configurar subdiretórios, pois eles são lidos automaticamente."
-                ElseIf DiretorioAntigo.Contains(NovoDiretorio) AndAlso lastNovo <> lastAntigo Then
+                ElseIf DiretorioAntigo.StartsWith(NovoDiretorio.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar, StringComparison.Ordinal) Then
                     'O novo diretório contém o outro que já está na lista de diretórios
                     'Não deve ser adicionado pois o diretório que já está na lista é lido automaticamente se contido dentro dele
                     msg2 = "O diretório " & NovoDiretorio & " contém o diretório " & DiretorioAntigo & ", que já foi adicionado. Caso queira configurar o novo diretório, exclua todos os diretórios que estão dentro dele!"

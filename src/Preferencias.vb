@@ -86,7 +86,6 @@ Public Class Preferencias
     Private Sub SelecionarDiretorio()
         Dim success As String = Nothing
         Dim s, x As String
-        Dim i, j As Integer
 
         If fdb1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' The box is cleared first, so a rejected folder leaves it empty rather than keeping
@@ -96,10 +95,6 @@ Public Class Preferencias
             s = fdb1.SelectedPath
             success = Nothing
 
-            ' Positions of the last path separator in the chosen and monitored paths. A Contains match
-            ' only counts as nesting when these differ.
-            i = s.LastIndexOf(IO.Path.DirectorySeparatorChar)
-
             ' The first monitored folder that equals, contains or lies inside the chosen path
             ' shows its message and ends the selection.
             For Each d As String In ServicoConfiguracao._DiretoriosLeitura
@@ -107,10 +102,10 @@ Public Class Preferencias
                 If x.Equals(s) Then
                     success = "O diretório " & s & " está configurado para ser monitorado."
                 Else
-                    j = x.LastIndexOf(IO.Path.DirectorySeparatorChar)
-                    If x.Contains(s) AndAlso i <> j Then
+                    ' Um diretório está dentro de outro quando o seu caminho começa pelo caminho do outro seguido do separador
+                    If x.StartsWith(s.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar, StringComparison.Ordinal) Then
                         success = "O diretório " & s & " contém o diretório " & x & ", que já está sendo monitorado."
-                    ElseIf s.Contains(x) AndAlso i <> j Then
+                    ElseIf s.StartsWith(x.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar, StringComparison.Ordinal) Then
                         success = "O diretório " & s & " está dentro do diretório " & x & ", que já está sendo monitorado."
                     End If
                 End If

@@ -11,6 +11,7 @@ Public Class ServicoEnvio
     Private ContLeitura As Integer
     Private threadsAndamento As New List(Of Integer)
     Private StatusExecucao As String = String.Empty
+    Private ReadOnly TravaStatusExecucao As New Object
     Private Const ServicoEmExecucao As String = "S"
     Private Const ServicoParado As String = "N"
 
@@ -22,7 +23,7 @@ Public Class ServicoEnvio
 
     Private ReadOnly Property IniciarLeitura
         Get
-            SyncLock StatusExecucao
+            SyncLock TravaStatusExecucao
                 Return StatusExecucao.Equals(ServicoEmExecucao)
             End SyncLock
         End Get
@@ -47,7 +48,7 @@ Public Class ServicoEnvio
     End Property
 
     Public Sub AtualizarStatusEnvio(ByVal status As String)
-        SyncLock StatusExecucao
+        SyncLock TravaStatusExecucao
             StatusExecucao = status
         End SyncLock
     End Sub
@@ -199,7 +200,7 @@ Public Class ServicoEnvio
         End Try
 
         Try
-            If (Not ServicoConfiguracao._NaoMoverArquivos AndAlso Not resultadosNaoMover.Contains(CType(envio.resultado, ProcessamentoXML))) Then
+            If (Not ServicoConfiguracao._NaoMoverArquivos AndAlso envio.resultado > 0 AndAlso Not resultadosNaoMover.Contains(CType(envio.resultado, ProcessamentoXML))) Then
                 envio.caminhoNovo = MoverArquivoEnviado(caminho, CType(envio.resultado, ProcessamentoXML))
                 dboEnvio.AtualizarRegistroArquivoMovido(envio.id, envio.caminhoNovo)
             End If

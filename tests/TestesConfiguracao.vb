@@ -94,6 +94,13 @@ Public Class TestesConfiguracao
             tela.txtDiretorioDestino.Text = Path.Combine(Pasta, "inexistente")
             Assert.StartsWith("ERRO: O Enviador XML não tem permissão", ComMensagens(salvar).Single)
 
+            ' O destino pode ficar ao lado de um diretório monitorado cujo nome começa igual
+            Dim monitorado As String = NovaPasta("monitorado")
+            ServicoConfiguracao._DiretoriosLeitura = New List(Of String) From {monitorado}
+            tela.fdb1.SelectedPath = Directory.CreateDirectory(Path.Combine(monitorado & "_irmao", "destino")).FullName
+            Assert.Empty(ComMensagens(Sub() InvocarPrivado(tela, "SelecionarDiretorio"), outraJanela:=Sub(dialogo) dialogo.AcceptButton.PerformClick()))
+            Assert.Equal(tela.fdb1.SelectedPath, tela.txtDiretorioDestino.Text)
+
             tela.txtDiretorioDestino.Text = ServicoConfiguracao._DiretorioArquivosEnviados
             Assert.Equal({"ERRO: O CPF/CNPJ informado não é usuário do serviço."}, ComMensagens(salvar))
         End Using

@@ -69,6 +69,17 @@ Public Class TestesEnvio
         Dim registro As Envio = New DboEnvio().Pesquisar(Today, Today, "repetida", "T"c).Single(Function(e) e.caminhoOriginal.StartsWith(leitura))
         Assert.Equal(ProcessamentoXML.Existencia, CType(registro.resultado, ProcessamentoXML))
         Assert.Equal(pastaDia & "3/repetida.xml", registro.caminhoNovo)
+
+        ' Sem conexão com o web service, o arquivo fica para a próxima rodada
+        Dim semConexao As String = Path.Combine(leitura, "sem_conexao.xml")
+        File.WriteAllText(semConexao, NFe(chave & "4", CnpjTeste))
+        ApontarServico(1)
+        Try
+            Assert.Equal(-RecebimentoDFePedidoResultado.FalhaEnvioRecebimento, New ServicoEnvio().EnviarDocumento(semConexao).resultado)
+        Finally
+            ApontarServico(PortaServico)
+        End Try
+        Assert.True(File.Exists(semConexao))
     End Sub
 
     <Fact>

@@ -100,7 +100,8 @@ Public Class TestesJanelas
     <Fact>
     Public Sub DiretoriosDeLeituraAdicionaRemoveESalva()
         Dim monitorado As String = NovaPasta("monitorado")
-        Dim outro As String = NovaPasta("outro")
+        ' O outro fica ao lado do monitorado, num diretório cujo nome começa pelo dele
+        Dim outro As String = Directory.CreateDirectory(Path.Combine(monitorado & "_irmao", "outro")).FullName
         Dim interno As String = Directory.CreateDirectory(Path.Combine(monitorado, "sub")).FullName
         ServicoConfiguracao._DiretoriosLeitura = New List(Of String) From {monitorado}
 

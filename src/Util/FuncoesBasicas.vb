@@ -10,6 +10,7 @@ Public Class FuncoesBasicas
 
         Try
             fi = value.GetType().GetField(value.ToString())
+            If fi Is Nothing Then Return value.ToString()
             attributes = CType(fi.GetCustomAttributes(GetType(ComponentModel.DescriptionAttribute), False), ComponentModel.DescriptionAttribute())
             Return If(attributes.Length > 0, attributes(0).Description, value.ToString())
 

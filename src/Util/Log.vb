@@ -19,7 +19,7 @@ Public Class Log
     ''' </summary>
     ''' <param name="msg">Mensagem a ser gravada</param>
     ''' <param name="nome">Nome do arquivo sem extensão (se vazio, é usada a data atual)</param>
-    Public Shared Sub GravarMsg(ByVal msg As String, Optional ByRef nome As String = Nothing)
+    Public Shared Sub GravarMsg(ByVal msg As String, Optional ByVal nome As String = Nothing)
         'Chamada por vários threads
         Dim fs As StreamWriter = Nothing
 
@@ -58,7 +58,7 @@ Public Class Log
     ''' Grava um erro no arquivo de exceções, criando-o se não existir
     ''' </summary>
     ''' <param name="ex">Objeto contendo as exceções a gravar</param>
-    Public Shared Sub GravarEx(ByRef ex As Exception, Optional ByRef nome As String = Nothing, Optional ByVal msgAdicional As String = Nothing)
+    Public Shared Sub GravarEx(ByRef ex As Exception, Optional ByVal nome As String = Nothing, Optional ByVal msgAdicional As String = Nothing)
         'Chamada por vários threads
         Dim fs As StreamWriter = Nothing
         Dim exRaiz As Exception

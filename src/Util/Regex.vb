@@ -19,7 +19,7 @@ Public Class Regex
     ''' <summary>
     ''' Expressão regular que identifica um CNPJ válido separado por pontos
     ''' </summary>
-    Public Shared CnpjFormatado As New System.Text.RegularExpressions.Regex("\d{2}(\d{3}\.){2}\d{3}\-\d{2}")
+    Public Shared CnpjFormatado As New System.Text.RegularExpressions.Regex("\d{2}(\.\d{3}){2}/\d{4}\-\d{2}")
 
 End Class
 End Namespace
