@@ -60,16 +60,15 @@ Public Class Diretorios
 
                 DiretorioAntigo = dgvDiretorios.Rows(i).Cells(0).Value
 
-                ' Um diretório está dentro de outro quando o seu caminho começa pelo caminho do outro
-                ' seguido do separador, assim C:\dados\abc não está dentro de C:\dados\ab.
+                ' C:\dados\abc não está dentro de C:\dados\ab: ver FuncoesBasicas.EstaDentroDoDiretorio.
                 If DiretorioAntigo.Equals(NovoDiretorio) Then
                     'Está repetido. Nao deve ser adicionado outro com o mesmo nome
                     msg2 = "O diretório " & NovoDiretorio & " já está configurado."
-                ElseIf NovoDiretorio.StartsWith(DiretorioAntigo.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar, StringComparison.Ordinal) Then
+                ElseIf FuncoesBasicas.EstaDentroDoDiretorio(NovoDiretorio, DiretorioAntigo) Then
                     'Está contido em outro, portanto não pdoe ser adicionado pois o outro já está sendo escaneado
                     'Desconsidero os diretórios iguais, pois já tratei acima
                     msg2 = "O diretório " & NovoDiretorio & " está dentro do diretório " & DiretorioAntigo & ", que já foi adicionado. Não é permitido configurar subdiretórios, pois eles são lidos automaticamente."
-                ElseIf DiretorioAntigo.StartsWith(NovoDiretorio.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar, StringComparison.Ordinal) Then
+                ElseIf FuncoesBasicas.EstaDentroDoDiretorio(DiretorioAntigo, NovoDiretorio) Then
                     'O novo diretório contém o outro que já está na lista de diretórios
                     'Não deve ser adicionado pois o diretório que já está na lista é lido automaticamente se contido dentro dele
                     msg2 = "O diretório " & NovoDiretorio & " contém o diretório " & DiretorioAntigo & ", que já foi adicionado. Caso queira configurar o novo diretório, exclua todos os diretórios que estão dentro dele!"

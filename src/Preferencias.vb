@@ -102,10 +102,9 @@ Public Class Preferencias
                 If x.Equals(s) Then
                     success = "O diretório " & s & " está configurado para ser monitorado."
                 Else
-                    ' Um diretório está dentro de outro quando o seu caminho começa pelo caminho do outro seguido do separador
-                    If x.StartsWith(s.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar, StringComparison.Ordinal) Then
+                    If FuncoesBasicas.EstaDentroDoDiretorio(x, s) Then
                         success = "O diretório " & s & " contém o diretório " & x & ", que já está sendo monitorado."
-                    ElseIf s.StartsWith(x.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar, StringComparison.Ordinal) Then
+                    ElseIf FuncoesBasicas.EstaDentroDoDiretorio(s, x) Then
                         success = "O diretório " & s & " está dentro do diretório " & x & ", que já está sendo monitorado."
                     End If
                 End If

@@ -19,5 +19,12 @@ Public Class FuncoesBasicas
         End Try
     End Function
 
+    ''' <summary>
+    ''' Indica se o caminho está dentro do diretório, isto é, se começa pelo caminho do diretório seguido do separador
+    ''' </summary>
+    Public Shared Function EstaDentroDoDiretorio(ByVal caminho As String, ByVal diretorio As String) As Boolean
+        Return caminho.StartsWith(diretorio.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar, StringComparison.Ordinal)
+    End Function
+
 End Class
 End Namespace
