@@ -187,10 +187,10 @@ Public Class ServicoEnvio
             envio.resultado = If(RecebimentoRetorno.resultado = RecebimentoDFePedidoResultado.Atendido, RecebimentoRetorno.resultadoProcessamentoDFe, -RecebimentoRetorno.resultado)
 
         Catch ex1 As XmlException
-            envio.resultado = 9
+            envio.resultado = ProcessamentoXML.FalhaEstruturaDocumento
         Catch ex As Exception
             Log.GravarEx(ex, Nothing, "Não foi possível carregar o arquivo. Motivo: " & ex.Message)
-            envio.resultado = -91
+            envio.resultado = -RecebimentoDFePedidoResultado.FalhaGeracao
         End Try
 
         Try
@@ -289,7 +289,7 @@ Public Class ServicoEnvio
                         envio = EnviarDocumento(arquivo)
 
                         'Operação falha (de envio) por falta de conexão com a internet
-                        If (envio.resultado = -92) Then
+                        If (envio.resultado = -RecebimentoDFePedidoResultado.FalhaEnvioRecebimento) Then
                             cont += 1
                             If (cont = 50) Then
                                 Log.GravarMsg("Não foi possível conectar ao Web Service após 50 tentativas. O serviço será parado temporariamente.")
