@@ -66,7 +66,7 @@ Public Class Principal
         Log.GravarMsg("Aplicação encerrada... " + e.ToString)
     End Sub
 
-    Private Sub frmMain_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub Principal_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         AddHandler Application.ApplicationExit, AddressOf AppExit
 
@@ -286,8 +286,6 @@ Public Class Principal
     End Sub
 
     Private Sub PopularDgvHistoricoEnvio(ByRef envios As List(Of Envio))
-
-        Dim funcoes As Util.FuncoesBasicas = New Util.FuncoesBasicas
 
         dgvDocs.Rows.Clear()
 
