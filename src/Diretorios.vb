@@ -110,8 +110,8 @@ Public Class Diretorios
                 ServicoMessageBox.MensagemErro(msg)
             Else
                 'Converte a grid para enumerable(of String) antes de acessar as config
-                Dim dgv = From diretorio As DataGridViewRow In dgvDiretorios.Rows Select CStr(diretorio.Cells(0).Value)
-                ServicoConfiguracao.SalvarDiretorios(dgv)
+                Dim listaDiretorios = From diretorio As DataGridViewRow In dgvDiretorios.Rows Select CStr(diretorio.Cells(0).Value)
+                ServicoConfiguracao.SalvarDiretorios(listaDiretorios)
 
                 ' This is reached only when saving returned without an exception. After a failure
                 ' naoSalvo stays True, so closing still asks for confirmation.

@@ -1,7 +1,7 @@
 Imports EnviadorXML.Util
 
 Public Class Preferencias
-    Private Sub Intervalo_Load(Byval sender As Object, Byval e As EventArgs) Handles Me.Load
+    Private Sub Preferencias_Load(Byval sender As Object, Byval e As EventArgs) Handles Me.Load
 
         ExibirConfiguracoes()
 
@@ -84,34 +84,33 @@ Public Class Preferencias
     End Sub
 
     Private Sub SelecionarDiretorio()
-        Dim success As String = Nothing
-        Dim s, x As String
+        Dim msgErro As String = Nothing
+        Dim diretorioSelecionado As String
 
         If fdb1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' The box is cleared first, so a rejected folder leaves it empty rather than keeping
             ' the previous path.
             txtDiretorioDestino.Text = String.Empty
 
-            s = fdb1.SelectedPath
-            success = Nothing
+            diretorioSelecionado = fdb1.SelectedPath
+            msgErro = Nothing
 
             ' The first monitored folder that equals, contains or lies inside the chosen path
             ' shows its message and ends the selection.
-            For Each d As String In ServicoConfiguracao._DiretoriosLeitura
-                x = d
-                If x.Equals(s) Then
-                    success = "O diretório " & s & " está configurado para ser monitorado."
+            For Each diretorioMonitorado As String In ServicoConfiguracao._DiretoriosLeitura
+                If diretorioMonitorado.Equals(diretorioSelecionado) Then
+                    msgErro = "O diretório " & diretorioSelecionado & " está configurado para ser monitorado."
                 Else
-                    If FuncoesBasicas.EstaDentroDoDiretorio(x, s) Then
-                        success = "O diretório " & s & " contém o diretório " & x & ", que já está sendo monitorado."
-                    ElseIf FuncoesBasicas.EstaDentroDoDiretorio(s, x) Then
-                        success = "O diretório " & s & " está dentro do diretório " & x & ", que já está sendo monitorado."
+                    If FuncoesBasicas.EstaDentroDoDiretorio(diretorioMonitorado, diretorioSelecionado) Then
+                        msgErro = "O diretório " & diretorioSelecionado & " contém o diretório " & diretorioMonitorado & ", que já está sendo monitorado."
+                    ElseIf FuncoesBasicas.EstaDentroDoDiretorio(diretorioSelecionado, diretorioMonitorado) Then
+                        msgErro = "O diretório " & diretorioSelecionado & " está dentro do diretório " & diretorioMonitorado & ", que já está sendo monitorado."
                     End If
                 End If
 
-                If success IsNot Nothing Then
-                    success &= vbCrLf & "Escolha um diretório que esteja em um caminho diferente dos diretórios monitorados!"
-                    ServicoMessageBox.MensagemErro(success)
+                If msgErro IsNot Nothing Then
+                    msgErro &= vbCrLf & "Escolha um diretório que esteja em um caminho diferente dos diretórios monitorados!"
+                    ServicoMessageBox.MensagemErro(msgErro)
                     Exit Sub
                 End If
             Next
